@@ -28,15 +28,15 @@ Public Class Form1
                 endread = False
                 archivestream.Seek(16 + 24 * (afsnumber - 1), IO.SeekOrigin.Begin)
                 Do
-                    ' Peek one byte, then step back so ReadChar consumes it; a zero byte ends the
-                    ' name.
+                    ' Peek one byte, then step back so ReadChar consumes it; a zero byte or the
+                    ' 16th character ends the name.
                     If archivebreader.ReadByte <> 0 Then
                         archivestream.Seek(-1, IO.SeekOrigin.Current)
                         afsname = afsname & archivebreader.ReadChar
                     Else
                         endread = True
                     End If
-                Loop Until endread = True
+                Loop Until endread = True Or afsname.Length = 16
                 ListBox1.Items.Add(afsname)
             Next
             Button1.Enabled = True
@@ -170,7 +170,7 @@ Public Class Form1
                         Else
                             endread = True
                         End If
-                    Loop Until endread = True
+                    Loop Until endread = True Or afsname.Length = 16
                     ListBox1.Items.Add(afsname)
                 Next
                 Button1.Enabled = True
