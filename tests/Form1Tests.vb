@@ -21,6 +21,7 @@ Public Class Form1Tests
 
     Public Sub New()
         IO.Directory.CreateDirectory(folder)
+        ' Mono's file dialogs would open in the folder of the last test, deleted by now.
         form.OpenFileDialog1.InitialDirectory = folder
         form.exportfile.InitialDirectory = folder
         form.importfile.InitialDirectory = folder
