@@ -17,12 +17,13 @@ Public Class Form1
         If OpenFileDialog1.ShowDialog = Windows.Forms.DialogResult.OK Then
             ListBox1.Items.Clear()
             archivestream = New IO.FileStream(OpenFileDialog1.FileName, IO.FileMode.Open)
-            archivebreader = New IO.BinaryReader(archivestream)
+            archivebreader = New IO.BinaryReader(archivestream, System.Text.Encoding.GetEncoding("iso-8859-1"))
 
             archivestream.Seek(8, IO.SeekOrigin.Begin)
             ' The entry count is the single byte at offset 8, so an archive lists at most 255
             ' entries. Index entries start at offset 16 and take 24 bytes each: a 16-byte
-            ' zero-padded name, then the size and the start offset as Int32.
+            ' zero-padded name, one Latin-1 byte per character, then the size and the start
+            ' offset as Int32.
             For afsnumber As Integer = 1 To archivebreader.ReadByte
                 afsname = ""
                 endread = False
@@ -49,7 +50,7 @@ Public Class Form1
     End Sub
 
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
-        If exportfile.ShowDialog = Windows.Forms.DialogResult.OK Then
+        If ListBox1.SelectedIndex <> -1 AndAlso exportfile.ShowDialog = Windows.Forms.DialogResult.OK Then
             archivestream = New IO.FileStream(OpenFileDialog1.FileName, IO.FileMode.Open)
             archivebreader = New IO.BinaryReader(archivestream)
             ' Entry i keeps its size at 32 + 24 * i and its start offset right after; entry 2 is
@@ -79,7 +80,7 @@ Public Class Form1
                 archivebreader = New IO.BinaryReader(archivestream)
                 importnewfile = New IO.FileStream(importfile.FileName, IO.FileMode.Open)
                 temparc = New IO.MemoryStream
-                temparcw = New IO.BinaryWriter(temparc)
+                temparcw = New IO.BinaryWriter(temparc, System.Text.Encoding.GetEncoding("iso-8859-1"))
                 'Re-Write the header
                 temparc.WriteByte(87)
                 temparc.WriteByte(65)
@@ -156,7 +157,7 @@ Public Class Form1
                 ListBox1.Items.Clear()
 
                 archivestream = New IO.FileStream(OpenFileDialog1.FileName, IO.FileMode.Open)
-                archivebreader = New IO.BinaryReader(archivestream)
+                archivebreader = New IO.BinaryReader(archivestream, System.Text.Encoding.GetEncoding("iso-8859-1"))
 
                 archivestream.Seek(8, IO.SeekOrigin.Begin)
                 For afsnumber As Integer = 1 To archivebreader.ReadByte

@@ -1,9 +1,10 @@
 ''' <summary>
 ''' Answers the modal dialogs that a click opens, in turn, as a user would: each answer is a text
 ''' typed into the dialog's editable box (Nothing types none) and the caption of the button pressed.
+''' Returns the timer that waits for them, to be stopped when no dialog comes.
 ''' </summary>
 Module Dialogs
-    Sub Answer(ParamArray answers As String())
+    Function Answer(ParamArray answers As String()) As Timer
         Dim done As Integer = 0
         Dim timer As New Timer With {.Interval = 100}
         AddHandler timer.Tick,
@@ -18,7 +19,8 @@ Module Dialogs
                 button.PerformClick()
             End Sub
         timer.Start()
-    End Sub
+        Return timer
+    End Function
 
     Function Find(parent As Control, match As Func(Of Control, Boolean)) As Control
         For Each child As Control In parent.Controls

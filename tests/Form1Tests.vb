@@ -102,6 +102,16 @@ Public Class Form1Tests
     End Sub
 
     <Fact>
+    Public Sub ExportWithNothingSelectedAsksForNoFile()
+        Load("first", "second", "third")
+        Dim path As String = IO.Path.Combine(folder, "export")
+        Dim unanswered As Timer = Answer(path, "Save")
+        form.Button2.PerformClick()
+        unanswered.Dispose()
+        Assert.False(IO.File.Exists(path))
+    End Sub
+
+    <Fact>
     Public Sub ImportAddsANamedEntryLast()
         Dim path As String = Load("first", "second", "third")
         Import("new", Data("imported file"))
@@ -111,6 +121,15 @@ Public Class Form1Tests
             Assert.Equal(Data(form.ListBox1.Items(index)), Export(index))
         Next
         Assert.Equal(Data("imported file"), Export(3))
+    End Sub
+
+    <Fact>
+    Public Sub ImportFitsANonAsciiNameInItsSlot()
+        Load("first")
+        Import("Zoé", Data("imported file"))
+        Assert.Equal({"first", "Zoé"}, form.ListBox1.Items.Cast(Of String))
+        Assert.Equal(Data("first"), Export(0))
+        Assert.Equal(Data("imported file"), Export(1))
     End Sub
 
     <Fact>
