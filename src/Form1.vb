@@ -13,11 +13,12 @@ Public Class Form1
     Dim importnewfile As IO.FileStream
     Dim buffer() As Byte
     Dim buffer2() As Byte
+    Dim namesencoding As System.Text.Encoding = System.Text.Encoding.GetEncoding("iso-8859-1")
     Private Sub LoadToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LoadToolStripMenuItem.Click
         If OpenFileDialog1.ShowDialog = Windows.Forms.DialogResult.OK Then
             ListBox1.Items.Clear()
             archivestream = New IO.FileStream(OpenFileDialog1.FileName, IO.FileMode.Open)
-            archivebreader = New IO.BinaryReader(archivestream, System.Text.Encoding.GetEncoding("iso-8859-1"))
+            archivebreader = New IO.BinaryReader(archivestream, namesencoding)
 
             archivestream.Seek(8, IO.SeekOrigin.Begin)
             ' The entry count is the single byte at offset 8, so an archive lists at most 255
@@ -80,7 +81,7 @@ Public Class Form1
                 archivebreader = New IO.BinaryReader(archivestream)
                 importnewfile = New IO.FileStream(importfile.FileName, IO.FileMode.Open)
                 temparc = New IO.MemoryStream
-                temparcw = New IO.BinaryWriter(temparc, System.Text.Encoding.GetEncoding("iso-8859-1"))
+                temparcw = New IO.BinaryWriter(temparc, namesencoding)
                 'Re-Write the header
                 temparc.WriteByte(87)
                 temparc.WriteByte(65)
@@ -157,7 +158,7 @@ Public Class Form1
                 ListBox1.Items.Clear()
 
                 archivestream = New IO.FileStream(OpenFileDialog1.FileName, IO.FileMode.Open)
-                archivebreader = New IO.BinaryReader(archivestream, System.Text.Encoding.GetEncoding("iso-8859-1"))
+                archivebreader = New IO.BinaryReader(archivestream, namesencoding)
 
                 archivestream.Seek(8, IO.SeekOrigin.Begin)
                 For afsnumber As Integer = 1 To archivebreader.ReadByte
