@@ -152,7 +152,7 @@ Public Class Form1Tests
 
     <Fact>
     Public Sub ExitClosesTheMainWindow()
-        form.SaveToolStripMenuItem.PerformClick()
+        form.ExitToolStripMenuItem.PerformClick()
         Assert.True(form.IsDisposed)
     End Sub
 End Class
