@@ -100,7 +100,7 @@ Public Class Form1
                     If index <> ListBox1.Items.Count Then
                         temparcw.Write(CType(ListBox1.Items(index), Char()))
                         ' Pad the name to fill its 16-byte slot.
-                        For W As Object = 1 To 16 - ListBox1.Items(index).Length
+                        For W As Integer = 1 To 16 - ListBox1.Items(index).Length
                             temparc.WriteByte(0)
                         Next
                         archivestream.Seek(32 + 24 * index, IO.SeekOrigin.Begin)
